@@ -37,6 +37,19 @@ Public Class Form1
 
     Private WithEvents jsw As JoystickUtils.JoystickWatcher
 
+    Public Sub New()
+        InitializeComponent()
+        timerTable = New Dictionary(Of InputValue, IExecutable)
+        timerList = New List(Of TimerPanel)
+        KeysMap = New List(Of Windows.Forms.Keys)
+        DragImageList = New ImageList
+        fc = New FormControler(Me)
+        ' 設定ファイルとお気に入りはプログラムのフォルダに置く
+        ConfigPath = My.Application.Info.DirectoryPath
+        FavoritePath = Path.Combine(ConfigPath, "favorite")
+        DefaultFavoriteFileName = "default.fav"
+    End Sub
+
     ''' <summary>
     ''' A missing or unreadable file falls back to defaults. Every load exception is swallowed.
     ''' </summary>
@@ -743,6 +756,11 @@ Public Class Form1
             TimerPanel_MouseMove(sender, e)
         End If
 
+    End Sub
+
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' パネルの上で押した位置。パネルのドラッグと枠なしウインドウの移動に使う
+        mousePoint = e.Location
     End Sub
 
     Private Sub TimerPanel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

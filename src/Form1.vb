@@ -82,8 +82,13 @@ Public Class ConfigData
         Dim sr As New XmlSerializer(GetType(ConfigData), xao)
         ' FileMode.Open throws if the file does not exist.
         Dim fs As New IO.FileStream(fileName, IO.FileMode.Open)
-        Dim data As ConfigData = CType(sr.Deserialize(fs), ConfigData)
-        fs.Close()
+        Dim data As ConfigData
+        ' A file that cannot be read is closed all the same, so that the save on exit can replace it.
+        Try
+            data = CType(sr.Deserialize(fs), ConfigData)
+        Finally
+            fs.Close()
+        End Try
         fs = Nothing
         sr = Nothing
         Return data
@@ -207,8 +212,12 @@ Public Class FluteTimerConfig
         Dim sr As New XmlSerializer(GetType(FluteTimerConfig))
         Dim fs As New IO.FileStream(fileName, IO.FileMode.Open)
         'XMLファイルから読み込み、逆シリアル化する
-        Dim _config As FluteTimerConfig = DirectCast(sr.Deserialize(fs), FluteTimerConfig)
-        fs.Close()
+        Dim _config As FluteTimerConfig
+        Try
+            _config = DirectCast(sr.Deserialize(fs), FluteTimerConfig)
+        Finally
+            fs.Close()
+        End Try
         fs = Nothing
         sr = Nothing
         _config.DoMigration()
