@@ -90,12 +90,16 @@ Friend Module Ui
         tm.Start()
     End Sub
 
+    Private messageTimer As Timer
+
     ''' <summary>
-    ''' Closes every message box that opens from now on and gives their texts.
+    ''' Closes every message box that opens from now on (until the next call) and gives their texts.
     ''' </summary>
     Public Function AnswerMessages() As List(Of String)
         Dim texts As New List(Of String)
+        If messageTimer IsNot Nothing Then messageTimer.Dispose()
         Dim tm As New Timer With {.Interval = 20}
+        messageTimer = tm
         AddHandler tm.Tick, Sub()
                                 For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
                                     texts.Add(CStr(box.GetType().GetField("msgbox_text", Hidden).GetValue(box)))
