@@ -76,13 +76,13 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs action on the first visible form of type T as soon as it opens: a modal dialog opened
+    ''' Runs action on the first visible form of type T (and typeName) as soon as it opens: a modal dialog opened
     ''' after this call is reached from inside its own message loop.
     ''' </summary>
-    Public Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
+    Public Sub WhenShown(Of T As Form)(ByVal action As Action(Of T), Optional ByVal typeName As String = Nothing)
         Dim tm As New Timer With {.Interval = 20}
         AddHandler tm.Tick, Sub()
-                                Dim found As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                Dim found As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
                                 If found Is Nothing Then Return
                                 tm.Dispose()
                                 action(found)
