@@ -786,6 +786,8 @@ Public Class Form1
                     ' The drag carries a list index, not the panel, so timerList must not be
                     ' reordered between drag start and drop.
                     Dim dragItem As TimerDragData = New TimerDragData(timerList.IndexOf(tp))
+                    ' Cleared before the drag, whose loop may still pass mouse moves to this handler.
+                    mousePoint = Point.Empty
                     Dim dragEffect As DragDropEffects = tp.DoDragDrop(dragItem, DragDropEffects.Move)
                     ImageList_EndDrag()
                 End If

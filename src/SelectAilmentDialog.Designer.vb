@@ -182,7 +182,6 @@ Partial Class SelectAilmentDialog
         'NumResistanceValue
         '
         Me.NumResistanceValue.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumResistanceValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumResistanceValue.Location = New System.Drawing.Point(110, 95)
         Me.NumResistanceValue.Name = "NumResistanceValue"
         Me.NumResistanceValue.Size = New System.Drawing.Size(60, 19)
@@ -200,7 +199,6 @@ Partial Class SelectAilmentDialog
         'NumResistanceIncreaseValue
         '
         Me.NumResistanceIncreaseValue.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumResistanceIncreaseValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumResistanceIncreaseValue.Location = New System.Drawing.Point(302, 95)
         Me.NumResistanceIncreaseValue.Name = "NumResistanceIncreaseValue"
         Me.NumResistanceIncreaseValue.Size = New System.Drawing.Size(60, 19)
@@ -218,7 +216,6 @@ Partial Class SelectAilmentDialog
         'NumResistanceIncreeseCount
         '
         Me.NumResistanceIncreeseCount.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumResistanceIncreeseCount.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumResistanceIncreeseCount.Location = New System.Drawing.Point(110, 120)
         Me.NumResistanceIncreeseCount.Name = "NumResistanceIncreeseCount"
         Me.NumResistanceIncreeseCount.Size = New System.Drawing.Size(60, 19)
@@ -236,7 +233,6 @@ Partial Class SelectAilmentDialog
         'NumAilmentValue
         '
         Me.NumAilmentValue.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumAilmentValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumAilmentValue.Location = New System.Drawing.Point(302, 120)
         Me.NumAilmentValue.Name = "NumAilmentValue"
         Me.NumAilmentValue.Size = New System.Drawing.Size(60, 19)
@@ -254,7 +250,6 @@ Partial Class SelectAilmentDialog
         'NumAccumulationDecreaseValue
         '
         Me.NumAccumulationDecreaseValue.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumAccumulationDecreaseValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumAccumulationDecreaseValue.Location = New System.Drawing.Point(110, 145)
         Me.NumAccumulationDecreaseValue.Name = "NumAccumulationDecreaseValue"
         Me.NumAccumulationDecreaseValue.Size = New System.Drawing.Size(60, 19)
@@ -272,7 +267,6 @@ Partial Class SelectAilmentDialog
         'NumAccumulationDecreaseTime
         '
         Me.NumAccumulationDecreaseTime.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumAccumulationDecreaseTime.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumAccumulationDecreaseTime.Location = New System.Drawing.Point(302, 145)
         Me.NumAccumulationDecreaseTime.Name = "NumAccumulationDecreaseTime"
         Me.NumAccumulationDecreaseTime.Size = New System.Drawing.Size(60, 19)
@@ -290,7 +284,6 @@ Partial Class SelectAilmentDialog
         'NumResistanceRatio
         '
         Me.NumResistanceRatio.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumResistanceRatio.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumResistanceRatio.Location = New System.Drawing.Point(110, 170)
         Me.NumResistanceRatio.Name = "NumResistanceRatio"
         Me.NumResistanceRatio.Size = New System.Drawing.Size(60, 19)
@@ -308,7 +301,6 @@ Partial Class SelectAilmentDialog
         'NumChangedResistanceRatio
         '
         Me.NumChangedResistanceRatio.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
-        Me.NumChangedResistanceRatio.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.NumChangedResistanceRatio.Location = New System.Drawing.Point(302, 170)
         Me.NumChangedResistanceRatio.Name = "NumChangedResistanceRatio"
         Me.NumChangedResistanceRatio.Size = New System.Drawing.Size(60, 19)
