@@ -26,12 +26,6 @@ Public Class AilmentTests
         Return d
     End Function
 
-    Private Shared Function StartWith(ByVal ParamArray datas() As TimerData) As Form1
-        Dim cd As New ConfigData
-        cd.Datas = datas
-        cd.SaveToFile(InFolder("default.fav"))
-        Return Start()
-    End Function
 
     Private Shared Function Gauge(ByVal p As TimerPanel) As String
         Return Text(p, "TimerLable")
@@ -68,8 +62,7 @@ Public Class AilmentTests
             Tick(p, 12)
             Assert.False(p.Enabled)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -107,14 +100,10 @@ Public Class AilmentTests
             ' 30 x 75% = 22.5 -> 22 with no bonus for no ailment type.
             Assert.Equal({"蓄積 25 / 100 - 残り 2 秒", "蓄積 13 / 100 - 残り 2 秒", "蓄積 22 / 100 - 残り 2 秒"}, ps.Select(Function(p) Gauge(p)))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
-    Private Shared Sub TypeKey(ByVal box As TextBox, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
-    End Sub
 
     <Fact>
     Public Sub DialogAppliesTheValuesAndMovesTheKeys()
@@ -164,8 +153,7 @@ Public Class AilmentTests
             f.MenuCount.PerformClick()
             Assert.Equal("F2", Text(Panels(f)(2), "HotkeyLabel"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -189,8 +177,7 @@ Public Class AilmentTests
             Assert.Equal({"'F4'は使用中です"}, messages)
             Assert.Equal("毒", Text(p, "NameLable"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 End Class

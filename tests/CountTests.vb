@@ -12,15 +12,9 @@ Public Class CountTests
         d.StopKey = New InputValue(Keys.F2)
         Dim other As New FlueteData("未設定", 0, 0, 0)
         other.StartKey = New InputValue(Keys.F3)
-        Dim cd As New ConfigData
-        cd.Datas = {d, other}
-        cd.SaveToFile(InFolder("default.fav"))
-        Return Start()
+        Return StartWith(d, other)
     End Function
 
-    Private Shared Sub TypeKey(ByVal box As TextBox, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
-    End Sub
 
     <Fact>
     Public Sub KeysCountUpToTheMaximumAndDownToZero()
@@ -39,8 +33,7 @@ Public Class CountTests
             Press(f, Keys.Home)
             Assert.Equal("0 個 / 3 個", Text(p, "CountLabel"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -77,8 +70,7 @@ Public Class CountTests
             Press(f, Keys.F2)
             Assert.Equal(6, p.Numerator)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -104,8 +96,7 @@ Public Class CountTests
             Assert.Equal({"カウントの値が最大値を超えています", "'F3'は使用中です"}, messages)
             Assert.Equal(1, p.Numerator)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 End Class

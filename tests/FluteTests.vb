@@ -14,12 +14,6 @@ Public Class FluteTests
         Return d
     End Function
 
-    Private Shared Function StartWith(ByVal ParamArray datas() As TimerData) As Form1
-        Dim cd As New ConfigData
-        cd.Datas = datas
-        cd.SaveToFile(InFolder("default.fav"))
-        Return Start()
-    End Function
 
     Private Shared Function Bar(ByVal p As TimerPanel) As ProgressBarEx
         Return DirectCast(p.Controls("TimerProgress"), ProgressBarEx)
@@ -49,8 +43,7 @@ Public Class FluteTests
             Assert.False(p.Enabled)
             Assert.Equal("残り 0 秒 / 60 秒", Text(p, "TimerLable"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -75,8 +68,7 @@ Public Class FluteTests
             Assert.True(DirectCast(ps(1), FlueteTimerPanel).Enabled)
             Assert.Equal(2, Bar(ps(1)).Value)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -99,8 +91,7 @@ Public Class FluteTests
             Press(f, Keys.F1)
             Assert.Equal("残り 200 秒 / 500 秒", Text(ps(0), "TimerLable"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -117,8 +108,7 @@ Public Class FluteTests
             Press(f, Keys.F1)
             Assert.Equal("残り 60 秒 / 60 秒", Text(p, "TimerLable"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -128,9 +118,6 @@ Public Class FluteTests
         item.Selected = True
     End Sub
 
-    Private Shared Sub TypeKey(ByVal box As TextBox, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
-    End Sub
 
     <Fact>
     Public Sub DialogAppliesTheMelodyTimesAndKeys()
@@ -163,8 +150,7 @@ Public Class FluteTests
             Application.DoEvents()
             Assert.Empty(Application.OpenForms.OfType(Of SelectDialog))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -189,8 +175,7 @@ Public Class FluteTests
             Press(f, Keys.F1)
             Assert.True(p.Enabled)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 End Class

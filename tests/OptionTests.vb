@@ -12,21 +12,12 @@ Public Class OptionTests
         CleanFolder()
     End Sub
 
-    Private Shared Sub SaveLayout(ByVal ParamArray datas() As TimerData)
-        Dim cd As New ConfigData
-        cd.Datas = datas
-        cd.SaveToFile(InFolder("default.fav"))
-    End Sub
-
     Private Shared Function Flute(ByVal key As InputValue) As FlueteData
         Dim d As New FlueteData("強走薬", 60, 0, 60)
         d.StartKey = key
         Return d
     End Function
 
-    Private Shared Sub TypeKey(ByVal box As TextBox, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(box, {New KeyEventArgs(key)})
-    End Sub
 
     Private Shared Function Running(ByVal f As Form1) As Boolean()
         Return Panels(f).Select(Function(p) DirectCast(p, FlueteTimerPanel).Enabled).ToArray()
@@ -34,8 +25,7 @@ Public Class OptionTests
 
     <Fact>
     Public Sub AllStopAndChangeViewKeys()
-        SaveLayout(Flute(New InputValue(Keys.F1)), Flute(New InputValue(Keys.F2)))
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWith(Flute(New InputValue(Keys.F1)), Flute(New InputValue(Keys.F2)))
         Try
             Dim ps As List(Of TimerPanel) = Panels(f)
             Press(f, Keys.F1)
@@ -51,15 +41,13 @@ Public Class OptionTests
             Press(f, Keys.Home)
             Assert.Equal({48, 48}, ps.Select(Function(p) p.Height))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
     <Fact>
     Public Sub OptionsDialogAppliesKeysDefaultsAndIntervalAndKeepsAKeyInUse()
-        SaveLayout(Flute(New InputValue(Keys.F1)))
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWith(Flute(New InputValue(Keys.F1)))
         Try
             Dim messages As List(Of String) = AnswerMessages()
             WhenShown(Of OptionDialog)(Sub(dlg)
@@ -97,8 +85,7 @@ Public Class OptionTests
             Assert.Equal(18, Panels(f)(0).Height)
             Assert.Equal(500, Panels(f)(0).Interval)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
         Dim saved As FluteTimerConfig = FluteTimerConfig.LoadFromFile(InFolder("mhfft.cfg"))
         Assert.True(saved.SpecialKey.Equals(New InputValue(Buttons.Button3)))
@@ -132,8 +119,7 @@ Public Class OptionTests
             GetType(Timer).GetMethod("OnTick", Hidden).Invoke(f.Timer1, {EventArgs.Empty})
             Assert.Equal(0.45, f.Opacity)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
 
         f = Start()
@@ -144,8 +130,7 @@ Public Class OptionTests
             Assert.Equal(FormBorderStyle.None, f.FormBorderStyle)
             Assert.Equal(0.45, f.Opacity)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -189,8 +174,7 @@ Public Class OptionTests
             Assert.Equal({False}, Running(f))
             Assert.Equal(Keys.F1, DirectCast(Panels(f).Single(), FlueteTimerPanel).Data.StartKey.Keys(0))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -201,8 +185,7 @@ Public Class OptionTests
         config.SaveToFile(InFolder("mhfft.cfg"))
         Dim special As New InputValue(Buttons.Button2)
         special.IsSpecialDown = True
-        SaveLayout(Flute(New InputValue(Buttons.Button2)), Flute(special))
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWith(Flute(New InputValue(Buttons.Button2)), Flute(special))
         Try
             f.ButtonPush_Event(Nothing, New ButtonEventArgs(Buttons.Button2))
             Assert.Equal({True, False}, Running(f))
@@ -216,8 +199,7 @@ Public Class OptionTests
             Assert.Equal({True, False}, Running(f))
             Assert.Equal("Button2", Text(Panels(f)(0), "HotKeyLabel"))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 End Class

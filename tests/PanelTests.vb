@@ -12,15 +12,13 @@ Public Class PanelTests
         Return p.Controls.Cast(Of Control).Single(Function(c) c.Name.ToLower() = "hotkeylabel").Text
     End Function
 
-    Private Shared Sub SaveFlutes(ByVal ParamArray keys() As Keys)
-        Dim cd As New ConfigData
-        cd.Datas = keys.Select(Function(k)
-                                   Dim d As New FlueteData(k.ToString(), 60, 30, 120)
-                                   d.StartKey = New InputValue(k)
-                                   Return CType(d, TimerData)
-                               End Function).ToArray()
-        cd.SaveToFile(InFolder("default.fav"))
-    End Sub
+    Private Shared Function StartWithFlutes(ByVal ParamArray keys() As Keys) As Form1
+        Return StartWith(keys.Select(Function(k)
+                                         Dim d As New FlueteData(k.ToString(), 60, 30, 120)
+                                         d.StartKey = New InputValue(k)
+                                         Return CType(d, TimerData)
+                                     End Function).ToArray())
+    End Function
 
     <Fact>
     Public Sub PlusAndItsMenuAddPanelsOnTheNextFreeKeyUpToF12()
@@ -42,15 +40,13 @@ Public Class PanelTests
             Assert.Equal(12, Panels(f).Count)
             Assert.Equal("F12", KeyText(Panels(f).Last()))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
     <Fact>
     Public Sub CloseRemovesThePanelAndItsKeyButNotWhileRunning()
-        SaveFlutes(Keys.F1, Keys.F2, Keys.F3)
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWithFlutes(Keys.F1, Keys.F2, Keys.F3)
         Try
             Dim ps As List(Of TimerPanel) = Panels(f)
             Dim height As Integer = f.Height
@@ -69,15 +65,13 @@ Public Class PanelTests
             f.MenuCount.PerformClick()
             Assert.Equal("F2", KeyText(Panels(f).Last()))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
     <Fact>
     Public Sub DroppingAPanelOnAnotherMovesIt()
-        SaveFlutes(Keys.F1, Keys.F2, Keys.F3)
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWithFlutes(Keys.F1, Keys.F2, Keys.F3)
         Try
             Dim ps As List(Of TimerPanel) = Panels(f)
             Dim drop As MethodInfo = GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -86,8 +80,7 @@ Public Class PanelTests
             Assert.Equal({ps(2), ps(0), ps(1)}, Panels(f))
             Assert.Equal({"+", "x", "x"}, Panels(f).Select(Function(p) Text(p, "FunctionLable")))
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 End Class

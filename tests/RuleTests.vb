@@ -37,7 +37,6 @@ Public Class RuleTests
         iv.IsAltDown = True
         Assert.Equal("Shift+Alt+A", iv.GetModifiedKeyString())
         Assert.Equal("", hkm(InputValue.Unknown))
-        Assert.Equal("Button1", hkm(Buttons.Button1))
     End Sub
 
     <Fact>

@@ -18,16 +18,9 @@ Public Class StartTests
         Return d
     End Function
 
-    Private Shared Sub SaveLayout(ByVal ParamArray datas() As TimerData)
-        Dim cd As New ConfigData
-        cd.Datas = datas
-        cd.SaveToFile(InFolder("default.fav"))
-    End Sub
-
     <Fact>
     Public Sub StartShowsTheLayoutAndExitSavesIt()
-        SaveLayout(Flute("笛A", Keys.F1), Counter("素材B", New InputValue(Keys.F2)))
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWith(Flute("笛A", Keys.F1), Counter("素材B", New InputValue(Keys.F2)))
         Dim ps As List(Of TimerPanel)
         Try
             ps = Panels(f)
@@ -39,11 +32,10 @@ Public Class StartTests
             f.MenuFeature.PerformClick()
             f.Location = New Point(40, 50)
         Finally
-            f.Close()
+            Quit(f)
         End Try
         Assert.True(File.Exists(InFolder("mhfft.cfg")))
         Assert.True(File.Exists(InFolder("default.fav")))
-        f.Dispose()
 
         f = Start()
         Try
@@ -53,8 +45,7 @@ Public Class StartTests
             Assert.True(f.MenuFeature.Checked)
             Assert.Equal(New Point(40, 50), f.Location)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -69,8 +60,7 @@ Public Class StartTests
             Assert.Equal("未設定", Text(ps(0), "NameLable"))
             Assert.False(f.MenuFluteMaster.Checked)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
         ' The unreadable files are replaced on exit.
         Assert.Equal("未設定", DirectCast(ConfigData.LoadFromFile(InFolder("default.fav")).Datas.Single(), FlueteData).Descript)
@@ -89,8 +79,7 @@ Public Class StartTests
             Press(f, Keys.F3)
             Assert.True(p.Enabled)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 
@@ -98,8 +87,7 @@ Public Class StartTests
     Public Sub HotkeysStartTheFluteAndCountAndTellShiftApart()
         Dim shifted As New InputValue(Keys.F2)
         shifted.IsShiftDown = True
-        SaveLayout(Flute("笛A", Keys.F1), Counter("素材B", New InputValue(Keys.F2)), Counter("素材C", shifted))
-        Dim f As Form1 = Start()
+        Dim f As Form1 = StartWith(Flute("笛A", Keys.F1), Counter("素材B", New InputValue(Keys.F2)), Counter("素材C", shifted))
         Try
             Dim ps As List(Of TimerPanel) = Panels(f)
             Press(f, Keys.F1)
@@ -111,8 +99,7 @@ Public Class StartTests
             Assert.Equal(3, DirectCast(ps(1), CountPanel).Numerator)
             Assert.Equal(3, DirectCast(ps(2), CountPanel).Numerator)
         Finally
-            f.Close()
-            f.Dispose()
+            Quit(f)
         End Try
     End Sub
 End Class

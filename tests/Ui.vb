@@ -35,6 +35,24 @@ Friend Module Ui
     End Function
 
     ''' <summary>
+    ''' Starts the program on a working layout of these panels.
+    ''' </summary>
+    Public Function StartWith(ByVal ParamArray datas() As TimerData) As Form1
+        Dim cd As New ConfigData
+        cd.Datas = datas
+        cd.SaveToFile(InFolder("default.fav"))
+        Return Start()
+    End Function
+
+    ''' <summary>
+    ''' Exits the program as 終了 does.
+    ''' </summary>
+    Public Sub Quit(ByVal f As Form1)
+        f.Close()
+        f.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' The panels that Form1 shows, top to bottom (the designer's hidden panel left out).
     ''' </summary>
     Public Function Panels(ByVal f As Form1) As List(Of TimerPanel)
@@ -58,6 +76,13 @@ Friend Module Ui
         Press(f, key)
         Press(f, key, True)
         Press(f, modifier, True)
+    End Sub
+
+    ''' <summary>
+    ''' A key pressed in a dialog's key box.
+    ''' </summary>
+    Public Sub TypeKey(ByVal box As TextBox, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(box, {New KeyEventArgs(key)})
     End Sub
 
     Public Sub Click(ByVal c As Control, Optional ByVal name As String = Nothing)
