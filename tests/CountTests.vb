@@ -75,6 +75,24 @@ Public Class CountTests
     End Sub
 
     <Fact>
+    Public Sub DialogTakesAPushedButtonIntoTheFocusedKeyBox()
+        Dim f As Form1 = StartWithCounter(1, 3)
+        Try
+            Dim p As CountPanel = DirectCast(Panels(f)(0), CountPanel)
+            WhenShown(Of CountOptionDialog)(Sub(dlg)
+                                                dlg.TextBox2.Focus()
+                                                PushButton(dlg, JoystickUtils.Buttons.Button5)
+                                                dlg.ButtonOK.PerformClick()
+                                            End Sub)
+            Click(p, "NameLabel")
+            f.ButtonPush_Event(Nothing, New JoystickUtils.ButtonEventArgs(JoystickUtils.Buttons.Button5))
+            Assert.Equal(0, p.Numerator)
+        Finally
+            Quit(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DialogRefusesACountAboveTheMaximumAndAKeyInUse()
         Dim f As Form1 = StartWithCounter(1, 3)
         Try

@@ -85,6 +85,15 @@ Friend Module Ui
         GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(box, {New KeyEventArgs(key)})
     End Sub
 
+    ''' <summary>
+    ''' A joystick button pushed while the dialog is open, raised from the dialog's watcher.
+    ''' </summary>
+    Public Sub PushButton(ByVal dlg As Form, ByVal button As JoystickUtils.Buttons)
+        Dim watcher As Object = dlg.GetType().GetField("_jsw", Hidden).GetValue(dlg)
+        Dim pushed As [Delegate] = DirectCast(GetType(JoystickUtils.JoystickWatcher).GetField("ButtonPushedEvent", Hidden).GetValue(watcher), [Delegate])
+        pushed.DynamicInvoke(watcher, New JoystickUtils.ButtonEventArgs(button))
+    End Sub
+
     Public Sub Click(ByVal c As Control, Optional ByVal name As String = Nothing)
         If name IsNot Nothing Then c = c.Controls.Find(name, True)(0)
         GetType(Control).GetMethod("OnClick", Hidden).Invoke(c, {EventArgs.Empty})
