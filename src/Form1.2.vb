@@ -748,11 +748,11 @@ Public Class Form1
             Timer1.Enabled = True
         End If
         ' With no title bar in transparent mode, holding any mouse button drags the form by the
-        ' cursor's offset from mousePoint. Otherwise the move may start a panel reorder.
+        ' cursor's offset from mousePoint. Otherwise a panel's move may start a panel reorder.
         If Config.IsTransparent AndAlso e.Button <> 0 Then
             Me.Left += (e.X - mousePoint.X)
             Me.Top += (e.Y - mousePoint.Y)
-        Else
+        ElseIf TypeOf sender Is TimerPanel Then
             TimerPanel_MouseMove(sender, e)
         End If
 
@@ -770,8 +770,9 @@ Public Class Form1
     Private Sub TimerPanel_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' A drag starts only once the cursor leaves the system drag rectangle centred on the press
         ' point. With a 4x4 size and a press at (10,10), the box spans x 8 to 11, so x=12 starts
-        ' the drag.
-        If Not mousePoint.IsEmpty Then
+        ' the drag. Only a move with the left button held drags: the press point may stay set after a
+        ' press on a panel's member, whose MouseUp is not passed on to the panel.
+        If Not mousePoint.IsEmpty AndAlso e.Button = MouseButtons.Left Then
             ' If the mouse moves outside the rectangle, start the drag.
             Dim dragBoxFromMouseDown As Rectangle = New Rectangle(mousePoint.X - (SystemInformation.DragSize.Width / 2), mousePoint.Y - (SystemInformation.DragSize.Height / 2), SystemInformation.DragSize.Width, SystemInformation.DragSize.Height)
             If Not dragBoxFromMouseDown.Contains(e.X, e.Y) Then

@@ -92,10 +92,6 @@ Public Class OptionTests
         Assert.Equal(500, saved.Interval)
     End Sub
 
-    Private Shared Sub MoveOn(ByVal c As Control, ByVal buttons As MouseButtons, ByVal x As Integer, ByVal y As Integer, Optional ByVal down As Boolean = False)
-        GetType(Control).GetMethod(If(down, "OnMouseDown", "OnMouseMove"), Hidden).Invoke(c, {New MouseEventArgs(buttons, 0, x, y, 0)})
-    End Sub
-
     <Fact>
     Public Sub MenuTogglesTakeEffectAndAreKept()
         Dim f As Form1 = Start()

@@ -83,4 +83,19 @@ Public Class PanelTests
             Quit(f)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AMoveOfTheWindowAfterAPressOnABarLeavesItRunning()
+        Dim f As Form1 = StartWithFlutes(Keys.F1, Keys.F2)
+        Try
+            Dim ps As List(Of TimerPanel) = Panels(f)
+            ' The bar's MouseUp never reaches the panel, so the press point stays set.
+            MoveOn(ps(0).Controls("TimerProgress"), MouseButtons.Right, 10, 5, True)
+            MoveOn(f, MouseButtons.None, f.ClientSize.Width - 2, f.ClientSize.Height - 2)
+            MoveOn(f, MouseButtons.Left, f.ClientSize.Width - 2, 2)
+            Assert.Equal(ps, Panels(f))
+        Finally
+            Quit(f)
+        End Try
+    End Sub
 End Class

@@ -53,6 +53,13 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
+    ''' A mouse move, or with down a press, on the control at (x, y) in its own coordinates.
+    ''' </summary>
+    Public Sub MoveOn(ByVal c As Control, ByVal buttons As MouseButtons, ByVal x As Integer, ByVal y As Integer, Optional ByVal down As Boolean = False)
+        GetType(Control).GetMethod(If(down, "OnMouseDown", "OnMouseMove"), Hidden).Invoke(c, {New MouseEventArgs(buttons, 0, x, y, 0)})
+    End Sub
+
+    ''' <summary>
     ''' The panels that Form1 shows, top to bottom (the designer's hidden panel left out).
     ''' </summary>
     Public Function Panels(ByVal f As Form1) As List(Of TimerPanel)
