@@ -23,9 +23,9 @@ Public Class AilmentsData : Inherits TimerData
     Public AilmentValue As Integer = 0
 
     ''' <summary>
-    ''' Returns a boxed Boolean. Any object that is not AilmentsData gives False.
+    ''' Any object that is not AilmentsData gives False.
     ''' </summary>
-    Public Overloads Function Equals(obj As Object) As Object
+    Public Overrides Function Equals(obj As Object) As Boolean
         If obj Is Nothing Then
             Return False
         End If

@@ -383,6 +383,7 @@ Public Class AilmentsTimerPanel
                     If Not b Then
                         ' SwapHotKey失敗なら変更はなかったことにする
                         Me.AilmentsData.StartKey = iv0
+                        HotKeyText = (New HotKeyMap).GetModifiedString(iv0)
                         MsgBox(String.Format("'{0}'は使用中です", niv0.GetModifiedKeyString))
                     End If
 

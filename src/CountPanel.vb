@@ -206,47 +206,51 @@ Public Class CountPanel
         Dim deckey As InputValue = panel._StopKey
 
         ' Key hooking is off while the dialog is open, so keys pressed in it do not step any
-        ' timer. It is turned back on after the dialog is disposed.
+        ' timer. It is turned back on after the dialog is disposed, even when applying fails.
         FormControler.CanKeyHook = False
-        dlg.IncKey = inikey
-        dlg.DecKey = deckey
-        dlg.CountData = panel.CountData
-        dlg.TimerKeys = FormControler.GetTimerTable
+        Try
+            dlg.IncKey = inikey
+            dlg.DecKey = deckey
+            dlg.CountData = panel.CountData
+            dlg.TimerKeys = FormControler.GetTimerTable
 
-        If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            Dim nStartKey As InputValue = dlg.CountData.StartKey
-            Dim nStopKey As InputValue = dlg.CountData.StopKey
-            panel.CountData = dlg.CountData
+            If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                Dim nStartKey As InputValue = dlg.CountData.StartKey
+                Dim nStopKey As InputValue = dlg.CountData.StopKey
+                panel.CountData = dlg.CountData
 
-            'インクリメントキーの設定処理
-            If Not inikey.Equals(nStartKey) Then
-                ' The label changes only when the registration moves to the new key.
-                If FormControler.SwapHotKey(inikey, nStartKey) Then
-                    panel.HotKeyText = (New HotKeyMap).GetModifiedString(nStartKey)
-                Else
-                    panel.CountData.StartKey = inikey
-                    MsgBox(String.Format("'{0}'は使用中です", nStartKey.GetModifiedKeyString))
+                'インクリメントキーの設定処理
+                If Not inikey.Equals(nStartKey) Then
+                    ' The label changes only when the registration moves to the new key.
+                    If FormControler.SwapHotKey(inikey, nStartKey) Then
+                        panel.HotKeyText = (New HotKeyMap).GetModifiedString(nStartKey)
+                    Else
+                        panel._StartKey = inikey
+                        panel.HotKeyText = (New HotKeyMap).GetModifiedString(inikey)
+                        MsgBox(String.Format("'{0}'は使用中です", nStartKey.GetModifiedKeyString))
+                    End If
                 End If
-            End If
 
-            'デクリメントキーの設定処理
-            If (deckey IsNot Nothing AndAlso nStopKey Is Nothing) OrElse (deckey Is Nothing AndAlso nStopKey IsNot Nothing) OrElse (deckey IsNot Nothing AndAlso nStopKey IsNot Nothing AndAlso Not deckey.Equals(nStopKey)) Then
-                ' Stop key is optional. With no old key, the new one is added. When the key is
-                ' cleared, the old one is removed. Otherwise the registration is swapped.
-                If deckey Is Nothing Then
-                    FormControler.AddHotKey(nStopKey, Me)
-                ElseIf nStopKey Is Nothing Then
-                    FormControler.RemoveHotKey(deckey)
-                Else
-                    If Not FormControler.SwapHotKey(deckey, nStopKey) Then
-                        panel.CountData.StopKey = deckey
-                        MsgBox(String.Format("'{0}'は使用中です", nStopKey.GetModifiedKeyString))
+                'デクリメントキーの設定処理
+                If (deckey IsNot Nothing AndAlso nStopKey Is Nothing) OrElse (deckey Is Nothing AndAlso nStopKey IsNot Nothing) OrElse (deckey IsNot Nothing AndAlso nStopKey IsNot Nothing AndAlso Not deckey.Equals(nStopKey)) Then
+                    ' Stop key is optional. With no old key, the new one is added. When the key is
+                    ' cleared, the old one is removed. Otherwise the registration is swapped.
+                    If deckey Is Nothing Then
+                        FormControler.AddHotKey(nStopKey, Me)
+                    ElseIf nStopKey Is Nothing Then
+                        FormControler.RemoveHotKey(deckey)
+                    Else
+                        If Not FormControler.SwapHotKey(deckey, nStopKey) Then
+                            panel._StopKey = deckey
+                            MsgBox(String.Format("'{0}'は使用中です", nStopKey.GetModifiedKeyString))
+                        End If
                     End If
                 End If
             End If
-        End If
-        dlg.Dispose()
-        FormControler.CanKeyHook = True
+        Finally
+            dlg.Dispose()
+            FormControler.CanKeyHook = True
+        End Try
     End Sub
 #End Region
 

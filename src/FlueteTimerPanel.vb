@@ -217,8 +217,8 @@ Public Class FlueteTimerPanel
                     End If
 
                 ElseIf td.IsAlertWithElapsedTime Then
-                    ' This compares against the unscaled MaxTime, not the ratio-scaled maximum.
-                    If CountValue = (td.MaxTime - elapsedTime) Then
+                    ' This compares against the bar's maximum, scaled and capped as TimerStart set it.
+                    If CountValue = (CountMaximum - elapsedTime) Then
                         System.Media.SystemSounds.Exclamation.Play()
                     End If
                 End If

@@ -792,6 +792,7 @@ Public Class Form1
                     Dim dragEffect As DragDropEffects = tp.DoDragDrop(dragItem, DragDropEffects.Move)
                     ImageList_EndDrag()
                 End If
+                dragImage.Dispose()
                 ' Cleared so that later moves with the button still down do not start a second
                 ' drag.
                 mousePoint = Point.Empty

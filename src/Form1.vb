@@ -54,7 +54,7 @@ Public Class ConfigData
         ' serializer rejects the subclasses.
         For Each d As TimerData In Me.Datas
             Dim xai As New XmlArrayItemAttribute(d.GetType())
-            If Not xa.XmlArrayItems.Contains(xai) Then
+            If Not xa.XmlArrayItems.Cast(Of XmlArrayItemAttribute).Any(Function(x) x.Type Is xai.Type) Then
                 xa.XmlArrayItems.Add(xai)
             End If
         Next

@@ -96,8 +96,8 @@ Public Class HotKeyMap
                     Continue While
                 End Try
                 ' File numbers are 1-based: button 1 maps to enum value 0; numbers outside the
-                ' enum are ignored.
-                If (buttonmap.ContainsKey(btnNo - 1)) Then
+                ' enum, and numbers with no name after them, are ignored.
+                If (values.Length > 1 AndAlso buttonmap.ContainsKey(btnNo - 1)) Then
                     buttonmap(btnNo - 1) = values(1)
                 End If
             End While

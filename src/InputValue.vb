@@ -170,10 +170,10 @@ Public Class InputValue
             Return False
         End If
 
-        vb0 = Values
-        vb1 = iv.Values
-        ' Value order is ignored. The stored arrays themselves are sorted before the element-wise
-        ' check.
+        vb0 = CType(Values.Clone, Integer())
+        vb1 = CType(iv.Values.Clone, Integer())
+        ' Value order is ignored. Copies of the stored arrays are sorted before the element-wise
+        ' check, so the bindings themselves keep their order.
         System.Array.Sort(vb0)
         System.Array.Sort(vb1)
         For i As Integer = 0 To vb0.Length - 1
@@ -183,8 +183,8 @@ Public Class InputValue
         Next
 
         If vbmod1 Then
-            vb0 = Modifiers
-            vb1 = iv.Modifiers
+            vb0 = CType(Modifiers.Clone, Integer())
+            vb1 = CType(iv.Modifiers.Clone, Integer())
             System.Array.Sort(vb0)
             System.Array.Sort(vb1)
             For i As Integer = 0 To vb0.Length - 1
@@ -215,11 +215,17 @@ Public Class InputValue
 
     Public Overloads Overrides Function GetHashCode() As Integer
         Dim r As Integer
-        ' XOR of the first value, the type and the first modifier. For example, value 65 with
-        ' modifier 16 gives 81 before the type is mixed in.
-        r = Values(0) Xor CInt(Type)
+        ' XOR of the type and of every value and modifier, so bindings that Equals matches in any
+        ' order hash alike. For example, value 65 with modifier 16 gives 81 before the type is
+        ' mixed in.
+        r = CInt(Type)
+        For Each v As Integer In Values
+            r = r Xor v
+        Next
         If Modifiers IsNot Nothing Then
-            r = r Xor Modifiers(0)
+            For Each m As Integer In Modifiers
+                r = r Xor m
+            Next
         End If
         Return r
     End Function

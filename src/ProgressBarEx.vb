@@ -57,15 +57,15 @@ Public Class ProgressBarEx
                             (_Maximum - _Minimum)
                     End If
                     ' With the designer's 152x25 size and Padding 1, Rect.Width is 152-2-2 = 148,
-                    ' so Value 50 of 100 gives 74.
-                    invalPrev.Width = Convert.ToInt32(Rect.Width * Percent)
+                    ' so Value 50 of 100 gives 74, and the extent ends at Rect.X + 74 = 76.
+                    invalPrev.Width = Rect.X + Convert.ToInt32(Rect.Width * Percent)
                     If (Maximum - Minimum) = 0 Then
                         Percent = 0
                     Else
                         Percent = (prevValue - _Minimum) / _
                             (_Maximum - _Minimum)
                     End If
-                    invalCurr.Width = Convert.ToInt32(Rect.Width * Percent)
+                    invalCurr.Width = Rect.X + Convert.ToInt32(Rect.Width * Percent)
 
                 Case ProgressBarStyleEx.Block
                     Dim wSpace As Integer = 2
@@ -206,6 +206,7 @@ Public Class ProgressBarEx
     ''' All geometry follows Width and Height, so the whole control repaints.
     ''' </summary>
     Protected Overrides Sub OnResize(ByVal eventargs As System.EventArgs)
+        MyBase.OnResize(eventargs)
         Me.Invalidate()
     End Sub
 
@@ -324,7 +325,7 @@ Public Class ProgressBarEx
         g1.FillRectangle(backGroundBrush, Me.ClientRectangle)
 
         ' Minimum < Maximum keeps the division below from dividing by zero.
-        If (Me.Minimum < Me.Maximum AndAlso Me.Value <> 0) Then
+        If (Me.Minimum < Me.Maximum AndAlso Me.Value <> Me.Minimum) Then
             Dim Percent As Decimal = (Me.Value - Me.Minimum) / (Me.Maximum - Me.Minimum)
             Dim Rect As Rectangle
             Dim img As Bitmap
@@ -344,6 +345,7 @@ Public Class ProgressBarEx
                         Case BrushType.Gradient
                             img = GradientRectangle(Me.ForeColor, Rect.Width, Rect.Height)
                             g1.DrawImage(img, Rect.Left, Rect.Top)
+                            img.Dispose()
                     End Select
                     Exit Select
                 Case ProgressBarStyleEx.Block
@@ -374,6 +376,7 @@ Public Class ProgressBarEx
                                     g1.DrawImage(img, Rect)
                             End Select
                         End While
+                        img.Dispose()
 
                     End If
                     Exit Select
@@ -381,16 +384,19 @@ Public Class ProgressBarEx
         End If
         ' Drawn last over the fill; subtracting offSet keeps the right and bottom lines inside the
         ' control.
-        g1.DrawRectangle(New Pen(BorderColor), 0, 0, Me.ClientRectangle.Width - offSet, Me.ClientRectangle.Height - offSet)
+        Using borderPen As New Pen(BorderColor)
+            g1.DrawRectangle(borderPen, 0, 0, Me.ClientRectangle.Width - offSet, Me.ClientRectangle.Height - offSet)
+        End Using
 
         g1.Dispose()
         gradientBrush.Dispose()
         backGroundBrush.Dispose()
 
         'バッファリングされたビットマップイメージをフォームに描画
+        ' The paint event's Graphics belongs to the caller, so only the buffer is disposed here.
         Dim grp As System.Drawing.Graphics = e.Graphics
         grp.DrawImage(bmp, 0, 0)
-        grp.Dispose()
+        bmp.Dispose()
     End Sub
 
     ''' <summary>

@@ -37,26 +37,28 @@ Public Class SelectDialog
 
         '種類設定ファイル読み込み
         st = New StreamReader(DataFilePath & "\flute.csv", System.Text.Encoding.GetEncoding(932))
-        While st.Peek() > -1
-            data = st.ReadLine()
-            If data.StartsWith("#") Then
-                Continue While
-            End If
+        Try
+            While st.Peek() > -1
+                data = st.ReadLine()
+                If data.StartsWith("#") Then
+                    Continue While
+                End If
 
-            Dim strs() As String = data.Split(","c)
-            ' Hashtable.Add throws on a repeated type name, and every line needs at least one
-            ' comma.
-            nameTable.Add(strs(0), strs(1))
-            ComboBox1.Items.Add(strs(0))
-        End While
-        st.Close()
+                Dim strs() As String = data.Split(","c)
+                ' Hashtable.Add throws on a repeated type name, and every line needs at least one
+                ' comma.
+                nameTable.Add(strs(0), strs(1))
+                ComboBox1.Items.Add(strs(0))
+            End While
+        Finally
+            st.Close()
+        End Try
 
-        ' Every character of this key is removed from each code, so any row whose code uses only
-        ' these letters and "-" is listed. Setting SelectedIndex next fires
-        ' ComboBox1_SelectedIndexChanged, which rebuilds the list again with the first type's
-        ' filter and selects row 0.
-        RefleshListView("wyrbagpco-")
+        ' Setting SelectedIndex fires ComboBox1_SelectedIndexChanged, which lists the first type's
+        ' rows and selects row 0. The list is then rebuilt with every character of this key removed
+        ' from each code, so every row is listed and the stored melody is found whatever its type.
         ComboBox1.SelectedIndex = 0
+        RefleshListView("wyrbagpco-")
 
         '選択されたアイテムを再選択する
         Dim LVI As ListViewItem = ListView1.FindItemWithText(SelectData.Descript)
@@ -65,8 +67,7 @@ Public Class SelectDialog
             LVI = ListView1.FindItemWithText(SelectData.Descript, False, index + 1)
             index = LVI.Index
         End If
-        ' Row 0 was selected and focused by the combo box handler. Clear it so only the stored
-        ' melody stays marked.
+        ' Row 0 may still be selected and focused. Clear it so only the stored melody stays marked.
         ListView1.Items(0).Selected = False
         ListView1.Items(0).Focused = False
         ListView1.Items(index).Selected = True
@@ -277,6 +278,8 @@ Public Class SelectDialog
 
         'キー設定取得
         Dim newStartKey As InputValue = GetInputValue(TextStartKey.Tag, CheckShiftStart.Checked, CheckCtrlStart.Checked, CheckAltStart.Checked, CheckSpecialStart.Checked)
+        ' A box with no key keeps the old start key.
+        If newStartKey Is Nothing Then newStartKey = oldStartKey
         '他で使っているか？
         If Not oldStartKey.Equals(newStartKey) Then
             If TimerKeys.ContainsKey(newStartKey) Then
@@ -409,8 +412,8 @@ Public Class SelectDialog
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
-        If TabControl1.SelectedIndex = 0 Then
-            ' Assumes a row is still focused when the first tab is shown again.
+        ' A type with no rows leaves no row focused.
+        If TabControl1.SelectedIndex = 0 AndAlso ListView1.FocusedItem IsNot Nothing Then
             ListView1.FocusedItem.Focused = True
             ListView1.FocusedItem.EnsureVisible()
             ListView1.Select()
@@ -555,6 +558,7 @@ Public Class SelectDialog
         If (0 < r.Width) Then
             e.Graphics.DrawImage(img, r)
         End If
+        img.Dispose()
     End Sub
 
     ''' <summary>

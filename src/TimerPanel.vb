@@ -129,7 +129,9 @@ Public Class TimerPanel
     ''' </summary>
     Private Sub DrawBorder(ByVal c As Control)
         Dim g As Graphics = c.CreateGraphics
-        g.FillRectangle(New SolidBrush(c.BackColor), 0, 0, c.Width, c.Height)
+        Using b As New SolidBrush(c.BackColor)
+            g.FillRectangle(b, 0, 0, c.Width, c.Height)
+        End Using
         Dim p As New Pen(Color.Gray, 1)
         p.DashStyle = Drawing2D.DashStyle.Solid
         g.DrawRectangle(p, 0, 0, c.Width - 1, c.Height - 1)

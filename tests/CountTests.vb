@@ -75,6 +75,31 @@ Public Class CountTests
     End Sub
 
     <Fact>
+    Public Sub KeysTakenWhileTheDialogWasOpenStayWithTheOldKeys()
+        Dim f As Form1 = StartWithCounter(1, 3)
+        Try
+            Dim p As CountPanel = DirectCast(Panels(f)(0), CountPanel)
+            Dim messages As List(Of String) = AnswerMessages()
+            WhenShown(Of CountOptionDialog)(Sub(dlg)
+                                                ' The dialog checks the keys against the table as it was when it opened.
+                                                dlg.TimerKeys.Clear()
+                                                TypeKey(dlg.TextBox1, Keys.F3)
+                                                TypeKey(dlg.TextBox2, Keys.End)
+                                                dlg.ButtonOK.PerformClick()
+                                            End Sub)
+            Click(p, "NameLabel")
+            Assert.Equal({"'F3'は使用中です", "'End'は使用中です"}, messages)
+            Assert.Equal("F1", Text(p, "HotkeyLabel"))
+            Press(f, Keys.F1)
+            Press(f, Keys.F1)
+            Press(f, Keys.F2)
+            Assert.Equal(2, p.Numerator)
+        Finally
+            Quit(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DialogTakesAPushedButtonIntoTheFocusedKeyBox()
         Dim f As Form1 = StartWithCounter(1, 3)
         Try

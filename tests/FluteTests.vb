@@ -155,6 +155,37 @@ Public Class FluteTests
     End Sub
 
     <Fact>
+    Public Sub DialogFindsAMelodyOutsideTheFirstTypeAndShowsATypeWithNoRows()
+        Dim original As Byte() = File.ReadAllBytes(InFolder("flute.csv"))
+        File.WriteAllLines(InFolder("flute.csv"), {"白赤青,wrb", "緑だけ,g", "笛以外,-"}, System.Text.Encoding.GetEncoding(932))
+        Dim f As Form1 = StartWith(Flute(Keys.F1, 180, 0, 180, name:="強走薬"))
+        Try
+            Dim p As FlueteTimerPanel = DirectCast(Panels(f)(0), FlueteTimerPanel)
+            Dim chosen As String = Nothing
+            Dim err As Exception = Nothing
+            WhenShown(Of SelectDialog)(Sub(dlg)
+                                           chosen = dlg.ListView1.SelectedItems(0).Text
+                                           Try
+                                               dlg.ComboBox1.SelectedIndex = 1
+                                               dlg.TabControl1.SelectedIndex = 1
+                                               dlg.TabControl1.SelectedIndex = 0
+                                           Catch ex As Exception
+                                               err = ex
+                                           End Try
+                                           dlg.ButtonCancel.PerformClick()
+                                       End Sub)
+            Click(p, "NameLable")
+            Assert.Equal("強走薬", chosen)
+            Assert.Null(err)
+            Press(f, Keys.F1)
+            Assert.True(p.Enabled)
+        Finally
+            Quit(f)
+            File.WriteAllBytes(InFolder("flute.csv"), original)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DialogRefusesAKeyInUseAndCancelKeepsEverything()
         Dim f As Form1 = StartWith(Flute(Keys.F1, 60, 0, 60, name:="硬化薬"), Flute(Keys.F2, 60, 0, 60))
         Try

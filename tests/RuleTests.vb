@@ -7,7 +7,11 @@ Imports JoystickUtils
 Public Class RuleTests
     <Fact>
     Public Sub BindingsCompareByValuesModifiersAndFlags()
-        Assert.True(New InputValue({Keys.A, Keys.B}).Equals(New InputValue({Keys.B, Keys.A})))
+        Dim ba As New InputValue({Keys.B, Keys.A})
+        Dim table As New Dictionary(Of InputValue, Integer) From {{ba, 1}}
+        Assert.True(New InputValue({Keys.A, Keys.B}).Equals(ba))
+        Assert.Equal("B", ba.ToString())
+        Assert.True(table.ContainsKey(New InputValue({Keys.A, Keys.B})))
         Assert.True(New InputValue(Keys.A, {1, 2}).Equals(New InputValue(Keys.A, {2, 1})))
         Assert.False(New InputValue(Keys.A, New Integer() {}).Equals(New InputValue(Keys.A)))
         Assert.False(New InputValue(Keys.A).Equals(New InputValue(CType(Keys.A, Buttons))))
@@ -44,11 +48,12 @@ Public Class RuleTests
         Dim before As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = Folder
         Try
-            File.WriteAllLines(InFolder("ButtonName.csv"), {"# 名前", "2,決定", "x,無効", "99,範囲外", "3,取消,余り"}, System.Text.Encoding.GetEncoding(932))
+            File.WriteAllLines(InFolder("ButtonName.csv"), {"# 名前", "2,決定", "x,無効", "99,範囲外", "4", "3,取消,余り"}, System.Text.Encoding.GetEncoding(932))
             Dim hkm As New HotKeyMap
             Assert.Equal("Button1", hkm(Buttons.Button1))
             Assert.Equal("決定", hkm(Buttons.Button2))
             Assert.Equal("取消", hkm(New InputValue(Buttons.Button3)))
+            Assert.Equal("Button4", hkm(Buttons.Button4))
         Finally
             File.Delete(InFolder("ButtonName.csv"))
             Environment.CurrentDirectory = before
@@ -113,6 +118,7 @@ Public Class RuleTests
             Assert.True(flute.Equals(TryCast(datas(0), FlueteData)))
             Assert.Equal(120, DirectCast(datas(0), FlueteData).InitTime)
             Assert.True(ailment.Equals(TryCast(datas(1), AilmentsData)))
+            Assert.True(CObj(ailment).Equals(datas(1)))
             Assert.True(count.Equals(TryCast(datas(2), CountData)))
             Assert.DoesNotContain("FlueteDatas", File.ReadAllText(path))
         Finally
