@@ -50,8 +50,8 @@ Public Class ConfigData
 #Region "Public Method"
     Public Sub SaveToFile(ByVal fileName As String)
         Dim xa As New XmlAttributes()
-        ' Only the concrete TimerData types in the list are registered. Without these entries the
-        ' serializer rejects the subclasses.
+        ' Only the concrete TimerData types in the list are registered, each once. Without these
+        ' entries the serializer rejects the subclasses.
         For Each d As TimerData In Me.Datas
             Dim xai As New XmlArrayItemAttribute(d.GetType())
             If Not xa.XmlArrayItems.Cast(Of XmlArrayItemAttribute).Any(Function(x) x.Type Is xai.Type) Then
