@@ -1,5 +1,4 @@
 Imports System.Xml.Serialization
-Imports JoystickWatcher
 
 Public Class BufferedListView
     Inherits ListView
