@@ -282,18 +282,18 @@ Public Class FlueteTimerPanel
         Else
             'タイマー始動
             If initime <= 0 Then Return
-            Dim tmp
+            Dim barMaximum As Integer
             ' When the start time exceeds the maximum, the bar's maximum becomes initime, so the
             ' bar starts full rather than overflowing.
             If isChanged Then
-                tmp = initime
+                barMaximum = initime
             Else
-                tmp = maxtime
+                barMaximum = maxtime
             End If
 
             IsExtending = False
-            CountMaximum = tmp
-            CountValue = Math.Min(initime, tmp)
+            CountMaximum = barMaximum
+            CountValue = Math.Min(initime, barMaximum)
             ' Only this start path enables the timer. Extending leaves it running as it was.
             InnerTimer.Enabled = True
         End If
@@ -317,7 +317,7 @@ Public Class FlueteTimerPanel
         ' as TimerStart, so the bar keeps its scale before a start.
         Dim mt As Double = Math.Max(Data.MaxTime, Data.InitTime) * ratio
 
-        CountMaximum = If(_TimerData.IsMusic, Math.Min(mt, 600), mt)
+        CountMaximum = If(_TimerData.IsMusic, Math.Min(mt, UpperLimitTime), mt)
         IsExtending = False
     End Sub
 
