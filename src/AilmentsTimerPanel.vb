@@ -44,10 +44,6 @@ Public Class AilmentsTimerPanel
         End Set
     End Property
 
-    Private Delegate Sub ChangeFunctionTypeEventHandler(ByVal value As FunctionButtonType)
-    Private Delegate Sub FluteMasterChangedEventHandler()
-    Private Delegate Sub MusicChengedEventHandler()
-
     Private AilmentsCount As Integer = 0
     Private RemainingTime As Integer = 0
     Private ResistanceRatio As Integer
@@ -80,20 +76,18 @@ Public Class AilmentsTimerPanel
 #Region "イベントハンドラ"
 
     Protected Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles InnerTimer.Tick
-        Dim KeyPressedData As AilmentsData = _AilmentsData
-
         If CountValue > 0 Then
             ' RemainingTime counts ticks until the next drain step. Each step removes
             ' AccumulationDecreaseValue, clamped at zero.
             RemainingTime = RemainingTime - 1
             If RemainingTime = 0 Then
-                RemainingTime = KeyPressedData.AccumulationDecreaseTime
-                CountValue = Math.Max(0, CountValue - KeyPressedData.AccumulationDecreaseValue)
+                RemainingTime = _AilmentsData.AccumulationDecreaseTime
+                CountValue = Math.Max(0, CountValue - _AilmentsData.AccumulationDecreaseValue)
                 If CountValue = 0 Then
                     ' Draining to zero goes through InitTimer. That resets the trigger count, the
                     ' threshold and the ratio toggle.
                     [Stop]()
-                    CType(sender, Timer).Enabled = False
+                    InnerTimer.Enabled = False
                 End If
             End If
         Else
@@ -115,9 +109,8 @@ Public Class AilmentsTimerPanel
     Private Sub TimerProgress_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerProgress.ValueChanged
         Dim DoBurning As Boolean
         Dim AddValue As Integer
-        Dim lData As AilmentsData = _AilmentsData
 
-        AddValue = GetAddValue(lData)
+        AddValue = GetAddValue(_AilmentsData)
         ' This colours the bar by whether the next press would trigger, not by the current value.
         DoBurning = CountMaximum <= CountValue + AddValue
 
@@ -131,12 +124,9 @@ Public Class AilmentsTimerPanel
 #End Region
 
     Public Overloads Sub Start() Implements ITimer.Start
-        Dim Interval As Integer
         Dim AddValue As Integer
 
-        Dim lData As AilmentsData = _AilmentsData
-        AddValue = GetAddValue(lData)
-        Interval = lData.AccumulationDecreaseTime
+        AddValue = GetAddValue(_AilmentsData)
 
         If CountValue > 0 Then
             ' Already start
@@ -162,7 +152,7 @@ Public Class AilmentsTimerPanel
             Else
                 ' Reload
                 CountValue = CountValue + AddValue
-                RemainingTime = Interval
+                RemainingTime = _AilmentsData.AccumulationDecreaseTime
                 ' Turning the timer off and on restarts its tick countdown, so the drain period
                 ' starts from this press.
                 InnerTimer.Enabled = False
@@ -171,13 +161,13 @@ Public Class AilmentsTimerPanel
 
         Else
             ' Hasn't start
-            If lData.ResistanceValue <= 0 Then Exit Sub
+            If _AilmentsData.ResistanceValue <= 0 Then Exit Sub
 
             ' AilmentsCount is zero after InitTimer but keeps its value after a trigger.
             Dim val As Integer = Math.Min(_AilmentsData.ResistanceIncreeseCount, AilmentsCount) * _AilmentsData.ResistanceIncreaseValue
             CountMaximum = _AilmentsData.ResistanceValue + val
             CountValue = AddValue
-            RemainingTime = Interval
+            RemainingTime = _AilmentsData.AccumulationDecreaseTime
             InnerTimer.Enabled = True
         End If
         TimerReflesh()
@@ -317,10 +307,6 @@ Public Class AilmentsTimerPanel
         End Set
     End Property
 
-    Private Event ChangeFunctionType As ChangeFunctionTypeEventHandler
-    Private Event FluteMasterChanged As FluteMasterChangedEventHandler
-    Private Event MusicChenged As MusicChengedEventHandler
-
     Public Event LabelClick(ByVal sender As Object, ByVal e As EventArgs)
     Private Sub Label_Clicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles NameLable.Click
         RaiseEvent LabelClick(Me, e)
@@ -378,9 +364,7 @@ Public Class AilmentsTimerPanel
 
                     ' On failure only the key is rolled back. The other settings from the dialog
                     ' stay applied.
-                    Dim b = FormControler.SwapHotKey(iv0, niv0)
-
-                    If Not b Then
+                    If Not FormControler.SwapHotKey(iv0, niv0) Then
                         ' SwapHotKey失敗なら変更はなかったことにする
                         Me.AilmentsData.StartKey = iv0
                         HotKeyText = (New HotKeyMap).GetModifiedString(iv0)
@@ -402,9 +386,7 @@ Public Class AilmentsTimerPanel
                         FormControler.RemoveHotKey(iv1)
                     Else
                         ' 差し替え
-                        Dim b = FormControler.SwapHotKey(iv1, niv1)
-
-                        If Not b Then
+                        If Not FormControler.SwapHotKey(iv1, niv1) Then
                             ' SwapHotKey失敗なら変更はなかったことにする
                             Me.AilmentsData.StopKey = iv1
                             MsgBox(String.Format("'{0}'は使用中です", niv1.GetModifiedKeyString))
@@ -426,9 +408,7 @@ Public Class AilmentsTimerPanel
                         FormControler.RemoveHotKey(iv2)
                     Else
                         ' 差し替え
-                        Dim b = FormControler.SwapHotKey(iv2, niv2)
-
-                        If Not b Then
+                        If Not FormControler.SwapHotKey(iv2, niv2) Then
                             ' SwapHotKey失敗なら変更はなかったことにする
                             Me.AilmentsData.ChangeKey = iv2
                             MsgBox(String.Format("'{0}'は使用中です", niv2.GetModifiedKeyString))
