@@ -133,12 +133,11 @@ Public Class Form1
 
         titleHeight = GetTitleBarHeight(Me.Handle)
 
-        Dim dataFolder As Object = FavoritePath
-        Dim info As New DirectoryInfo(dataFolder)
+        Dim info As New DirectoryInfo(FavoritePath)
         If Not info.Exists Then
             ' The favourites folder must exist before the menu lists it, because
             ' Directory.GetFiles throws on a missing folder.
-            MkDir(dataFolder)
+            MkDir(FavoritePath)
         End If
 
         Config = LoadConfig(ConfigPath, ConfigName)
@@ -263,7 +262,7 @@ Public Class Form1
         tp.Interval = Config.Interval
         ' Paramの調整
         AddHandler tp.FunctionClick, AddressOf TimerPanel_ClickFunction
-        AddHandler tp.MouseDown, AddressOf Form1_MouseDown
+        AddHandler tp.MouseDown, AddressOf TimerPanel_MouseDown
         AddHandler tp.MouseMove, AddressOf Form1_MouseMove
         AddHandler tp.MouseUp, AddressOf TimerPanel_MouseUp
 
@@ -272,9 +271,9 @@ Public Class Form1
         AddHandler tp.DragDrop, AddressOf TimerPanel_DragDrop
 
         If TypeOf td Is FlueteData Then
-            Dim tpFlueret As FlueteTimerPanel = tp
-            tpFlueret.IsFluteMaseter = Config.IsFluteMaster
-            tpFlueret.IsFeature = Config.IsFeature
+            Dim flutePanel As FlueteTimerPanel = tp
+            flutePanel.IsFluteMaseter = Config.IsFluteMaster
+            flutePanel.IsFeature = Config.IsFeature
         End If
         For Each key As InputValue In td.InvokeKeys
             If key Is Nothing Then
@@ -309,10 +308,10 @@ Public Class Form1
             Exit Sub
         End If
         'イベントの発生したオブジェクトより後ろを一つ上にずらす
-        Dim ititial As Integer = timerList.LastIndexOf(td)
+        Dim removedIndex As Integer = timerList.LastIndexOf(td)
         ' Panels after the removed one move up by its height plus the margin, and the form shrinks
         ' by the same amount.
-        For i As Integer = ititial + 1 To timerList.Count - 1
+        For i As Integer = removedIndex + 1 To timerList.Count - 1
             Dim tp As TimerPanel = timerList(i)
             tp.Top = tp.Top - (td.Height + TimerMargin)
         Next
@@ -520,16 +519,14 @@ Public Class Form1
             If Not Config.ChangeViewKey.Equals(od.Config.ChangeViewKey) Then
                 ' On a clash the old key stays both registered and in Config, and only a message
                 ' is shown.
-                Dim ret As Boolean = SwapHotKey(Config.ChangeViewKey, od.Config.ChangeViewKey)
-                If ret Then
+                If SwapHotKey(Config.ChangeViewKey, od.Config.ChangeViewKey) Then
                     Config.ChangeViewKey = od.Config.ChangeViewKey
                 Else
                     MsgBox(String.Format("'{0}'は使用中です", od.Config.ChangeViewKey.GetModifiedKeyString()))
                 End If
             End If
             If Not Config.AllStopKey.Equals(od.Config.AllStopKey) Then
-                Dim ret As Boolean = SwapHotKey(Config.AllStopKey, od.Config.AllStopKey)
-                If ret Then
+                If SwapHotKey(Config.AllStopKey, od.Config.AllStopKey) Then
                     Config.AllStopKey = od.Config.AllStopKey
                 Else
                     MsgBox(String.Format("'{0}'は使用中です", od.Config.AllStopKey.GetModifiedKeyString()))
@@ -558,14 +555,14 @@ Public Class Form1
         Return fc
     End Function
 
-    Private Sub MenuTopMost_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuTopMost.Click
+    Private Sub MenuTopMost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuTopMost.Click
         ' This toggles the window rather than reading Checked. It relies on InitPanel having set
         ' both to the same value.
         Me.TopMost = Not Me.TopMost
         Config.IsTopMost = Me.TopMost
     End Sub
 
-    Private Sub MenuPlayBeep_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPlayBeep.Click
+    Private Sub MenuPlayBeep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPlayBeep.Click
         'オプション変更時の反映
         Dim b As Boolean = MenuPlayBeep.Checked
         For Each ctrl As TimerPanel In timerList
@@ -577,7 +574,7 @@ Public Class Form1
         Config.IsPlayedBeep = b
     End Sub
 
-    Private Sub MenuFluteMaster_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuFluteMaster.Click
+    Private Sub MenuFluteMaster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuFluteMaster.Click
         'オプション変更時の反映
         Dim b As Boolean = MenuFluteMaster.Checked
         For Each ctrl As TimerPanel In timerList
@@ -706,7 +703,6 @@ Public Class Form1
     ''' [B,C,A], and dropping C on A gives [C,A,B].
     ''' </summary>
     Private Sub MovePanel(ByVal toIdx As Integer, ByVal tp As TimerPanel)
-        Dim fromIdx As Integer = timerList.IndexOf(tp)
         timerList.Remove(tp)
         timerList.Insert(toIdx, tp)
     End Sub
@@ -758,7 +754,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TimerPanel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' パネルの上で押した位置。パネルのドラッグと枠なしウインドウの移動に使う
         mousePoint = e.Location
     End Sub
@@ -789,7 +785,7 @@ Public Class Form1
                     Dim dragItem As TimerDragData = New TimerDragData(timerList.IndexOf(tp))
                     ' Cleared before the drag, whose loop may still pass mouse moves to this handler.
                     mousePoint = Point.Empty
-                    Dim dragEffect As DragDropEffects = tp.DoDragDrop(dragItem, DragDropEffects.Move)
+                    tp.DoDragDrop(dragItem, DragDropEffects.Move)
                     ImageList_EndDrag()
                 End If
                 dragImage.Dispose()
