@@ -121,7 +121,7 @@ Public Class InputValue
                 r = c.ConvertToString(Keys(0))
             Case InputType.Joystick
                 Dim c As New JoystickUtils.ButtonsConverter
-                r = CType(c.ConvertToString(Buttons(0)), String)
+                r = c.ConvertToString(Buttons(0))
         End Select
         Return r
     End Function
@@ -139,9 +139,9 @@ Public Class InputValue
     End Function
 
     Public Function Equals(iv As InputValue) As Boolean Implements System.IEquatable(Of InputValue).Equals
-        Dim vb0() As Integer
-        Dim vb1() As Integer
-        Dim vbmod0, vbmod1 As Boolean
+        Dim ownSorted() As Integer
+        Dim otherSorted() As Integer
+        Dim noModifiers, bothModifiers As Boolean
 
         If iv Is Nothing Then
             Return False
@@ -160,35 +160,35 @@ Public Class InputValue
 
         ' A Nothing Modifiers array and a non-Nothing one never match, even when the latter is
         ' empty.
-        vbmod0 = (Modifiers Is Nothing) AndAlso (iv.Modifiers Is Nothing)
-        vbmod1 = Not (Modifiers Is Nothing) AndAlso Not (iv.Modifiers Is Nothing)
+        noModifiers = (Modifiers Is Nothing) AndAlso (iv.Modifiers Is Nothing)
+        bothModifiers = Not (Modifiers Is Nothing) AndAlso Not (iv.Modifiers Is Nothing)
 
-        If Not vbmod0 AndAlso Not vbmod1 Then
+        If Not noModifiers AndAlso Not bothModifiers Then
             Return False
         End If
-        If vbmod1 AndAlso Modifiers.Length <> iv.Modifiers.Length Then
+        If bothModifiers AndAlso Modifiers.Length <> iv.Modifiers.Length Then
             Return False
         End If
 
-        vb0 = CType(Values.Clone, Integer())
-        vb1 = CType(iv.Values.Clone, Integer())
+        ownSorted = CType(Values.Clone, Integer())
+        otherSorted = CType(iv.Values.Clone, Integer())
         ' Value order is ignored. Copies of the stored arrays are sorted before the element-wise
         ' check, so the bindings themselves keep their order.
-        System.Array.Sort(vb0)
-        System.Array.Sort(vb1)
-        For i As Integer = 0 To vb0.Length - 1
-            If vb0(i) <> vb1(i) Then
+        System.Array.Sort(ownSorted)
+        System.Array.Sort(otherSorted)
+        For i As Integer = 0 To ownSorted.Length - 1
+            If ownSorted(i) <> otherSorted(i) Then
                 Return False
             End If
         Next
 
-        If vbmod1 Then
-            vb0 = CType(Modifiers.Clone, Integer())
-            vb1 = CType(iv.Modifiers.Clone, Integer())
-            System.Array.Sort(vb0)
-            System.Array.Sort(vb1)
-            For i As Integer = 0 To vb0.Length - 1
-                If vb0(i) <> vb1(i) Then
+        If bothModifiers Then
+            ownSorted = CType(Modifiers.Clone, Integer())
+            otherSorted = CType(iv.Modifiers.Clone, Integer())
+            System.Array.Sort(ownSorted)
+            System.Array.Sort(otherSorted)
+            For i As Integer = 0 To ownSorted.Length - 1
+                If ownSorted(i) <> otherSorted(i) Then
                     Return False
                 End If
             Next
