@@ -34,8 +34,8 @@ Public Class ProgressBarEx
 
             ' The two widths hold the fill extents for the new and the old value; the band
             ' computed below spans the gap between them whichever is larger.
-            Dim invalPrev As Rectangle = Me.ClientRectangle
             Dim invalCurr As Rectangle = Me.ClientRectangle
+            Dim invalPrev As Rectangle = Me.ClientRectangle
 
             Dim invalExtra As New Rectangle
             ' A one-pixel inset that keeps the fill inside the border.
@@ -58,14 +58,14 @@ Public Class ProgressBarEx
                     End If
                     ' With the designer's 152x25 size and Padding 1, Rect.Width is 152-2-2 = 148,
                     ' so Value 50 of 100 gives 74, and the extent ends at Rect.X + 74 = 76.
-                    invalPrev.Width = Rect.X + Convert.ToInt32(Rect.Width * Percent)
+                    invalCurr.Width = Rect.X + Convert.ToInt32(Rect.Width * Percent)
                     If (Maximum - Minimum) = 0 Then
                         Percent = 0
                     Else
                         Percent = (prevValue - _Minimum) / _
                             (_Maximum - _Minimum)
                     End If
-                    invalCurr.Width = Rect.X + Convert.ToInt32(Rect.Width * Percent)
+                    invalPrev.Width = Rect.X + Convert.ToInt32(Rect.Width * Percent)
 
                 Case ProgressBarStyleEx.Block
                     Dim wSpace As Integer = 2
@@ -90,7 +90,7 @@ Public Class ProgressBarEx
                     While Rect.X + Rect.Width < viewSpace
                         Rect.X += Rect.Width + wSpace
                     End While
-                    invalPrev.Width = Rect.X + Rect.Width
+                    invalCurr.Width = Rect.X + Rect.Width
 
                     If (Maximum - Minimum) = 0 Then
                         Percent = 0
@@ -103,18 +103,18 @@ Public Class ProgressBarEx
                     While Rect.X + Rect.Width < viewSpace
                         Rect.X += Rect.Width + wSpace
                     End While
-                    invalCurr.Width = Rect.X + Rect.Width
+                    invalPrev.Width = Rect.X + Rect.Width
 
             End Select
 
             ' Old extent 40 and new extent 80 give a band at X 40, 42 wide; the extra 2 pixels
             ' widen it past the far block edge.
-            If (invalCurr.Width < invalPrev.Width) Then
-                invalExtra.X = invalCurr.Size.Width
-                invalExtra.Width = invalPrev.Width - invalCurr.Width + 2
-            Else
+            If (invalPrev.Width < invalCurr.Width) Then
                 invalExtra.X = invalPrev.Size.Width
                 invalExtra.Width = invalCurr.Width - invalPrev.Width + 2
+            Else
+                invalExtra.X = invalCurr.Size.Width
+                invalExtra.Width = invalPrev.Width - invalCurr.Width + 2
             End If
             ' Skips the top and bottom border lines.
             invalExtra.Y = offSet
@@ -315,7 +315,7 @@ Public Class ProgressBarEx
     ''' background is not painted first.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        Dim gradientBrush As System.Drawing.Brush = New SolidBrush(Me.ForeColor)
+        Dim foreBrush As System.Drawing.Brush = New SolidBrush(Me.ForeColor)
         Dim backGroundBrush As System.Drawing.Brush = New SolidBrush(Me.BackColor)
 
         Dim offSet As Integer = CInt(Pens.White.Width)
@@ -341,7 +341,7 @@ Public Class ProgressBarEx
                     If (Rect.Width <= 0) Then Exit Select
                     Select Case _BrushType
                         Case BrushType.Solid
-                            g1.FillRectangle(gradientBrush, Rect)
+                            g1.FillRectangle(foreBrush, Rect)
                         Case BrushType.Gradient
                             img = GradientRectangle(Me.ForeColor, Rect.Width, Rect.Height)
                             g1.DrawImage(img, Rect.Left, Rect.Top)
@@ -371,7 +371,7 @@ Public Class ProgressBarEx
                             Rect.X += Rect.Width + wSpace
                             Select Case _BrushType
                                 Case BrushType.Solid
-                                    g1.FillRectangle(gradientBrush, Rect)
+                                    g1.FillRectangle(foreBrush, Rect)
                                 Case BrushType.Gradient
                                     g1.DrawImage(img, Rect)
                             End Select
@@ -389,13 +389,12 @@ Public Class ProgressBarEx
         End Using
 
         g1.Dispose()
-        gradientBrush.Dispose()
+        foreBrush.Dispose()
         backGroundBrush.Dispose()
 
         'バッファリングされたビットマップイメージをフォームに描画
         ' The paint event's Graphics belongs to the caller, so only the buffer is disposed here.
-        Dim grp As System.Drawing.Graphics = e.Graphics
-        grp.DrawImage(bmp, 0, 0)
+        e.Graphics.DrawImage(bmp, 0, 0)
         bmp.Dispose()
     End Sub
 
