@@ -18,7 +18,7 @@ Public Class SelectDialog
 
     Private WithEvents jsw As JoystickUtils.JoystickWatcher
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SelectDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim st As StreamReader
         Dim data As String
 
@@ -159,7 +159,7 @@ Public Class SelectDialog
     ''' A joystick button is taken only while one of the three key boxes has focus. Modifier check
     ''' boxes are added later, in GetInputValue.
     ''' </summary>
-    Private Sub TextBox1_ButtonDown(ByVal sender As Object, ByVal e As JoystickUtils.ButtonEventArgs) Handles jsw.ButtonPushed
+    Private Sub TextBox_ButtonDown(ByVal sender As Object, ByVal e As JoystickUtils.ButtonEventArgs) Handles jsw.ButtonPushed
         Dim tb As TextBox = Nothing
         If TextStartKey.Focused Then
             tb = TextStartKey
@@ -192,8 +192,7 @@ Public Class SelectDialog
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         Dim key As String = ComboBox1.SelectedItem.ToString
-        Dim temp As String = CStr(nameTable(key))
-        RefleshListView(temp)
+        RefleshListView(CStr(nameTable(key)))
         ' An empty list leaves nothing selected, and OK then does nothing.
         If ListView1.Items.Count = 0 Then
         Else
@@ -215,7 +214,7 @@ Public Class SelectDialog
         'Listview再設定
         With ListView1
             Dim precise As Boolean = False
-            Dim temp As String
+            Dim rest As String
             .Items.Clear()
             .BeginUpdate()
 
@@ -225,23 +224,23 @@ Public Class SelectDialog
             End If
 
             For Each data As String In dataList
-                Dim data2 As String
+                Dim code As String
                 strs = data.Split(","c)
-                temp = strs(0)
-                data2 = temp
+                rest = strs(0)
+                code = rest
                 For Each c As Char In key.ToCharArray
-                    temp = temp.Replace(CStr(c), "")
-                    If temp = String.Empty Then
+                    rest = rest.Replace(CStr(c), "")
+                    If rest = String.Empty Then
                         Exit For
                     End If
                 Next
                 If precise Then '精密
-                    If temp <> data2 Then
+                    If rest <> code Then
                     Else
                         Continue For
                     End If
                 Else
-                    If temp = String.Empty Then
+                    If rest = String.Empty Then
                     Else
                         Continue For
                     End If
@@ -268,8 +267,8 @@ Public Class SelectDialog
         ' With no row selected, OK does nothing and the dialog stays open.
         If ListView1.SelectedItems.Count <= 0 Then Return
 
-        Dim index As String
-        Dim music As String
+        Dim musicCode As String
+        Dim descript As String
         Dim isMusic As Boolean
         Dim initTime As Integer
         Dim extraTime As Integer
@@ -306,17 +305,17 @@ Public Class SelectDialog
         '設定内容取得
         selectIndex = ListView1.SelectedItems(0).Index
         With ListView1.Items(selectIndex)
-            music = .SubItems(0).Text
+            descript = .SubItems(0).Text
             initTime = Integer.Parse(.SubItems(3).Text)
             extraTime = Integer.Parse(.SubItems(4).Text)
             maxTime = Integer.Parse(.SubItems(5).Text)
-            index = .Tag.ToString
+            musicCode = .Tag.ToString
         End With
 
         ' A melody code of "-" marks an entry that is not music.
-        isMusic = CBool(IIf(index = "-", False, True))
-        SelectData = New FlueteData(music, initTime, extraTime, maxTime)
-        SelectData.Music = index
+        isMusic = musicCode <> "-"
+        SelectData = New FlueteData(descript, initTime, extraTime, maxTime)
+        SelectData.Music = musicCode
         SelectData.IsMusic = isMusic
         If newStartKey IsNot Nothing Then
             SelectData.StartKey = newStartKey
@@ -376,12 +375,12 @@ Public Class SelectDialog
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         Dim selectIndex As Integer
-        Dim music As String '曲名？
+        Dim descript As String '曲名？
         Dim isMusic As Boolean
         Dim initTime As Integer
         Dim extraTime As Integer
         Dim maxTime As Integer
-        Dim index As String
+        Dim musicCode As String
 
         ' When a click empties the selection, the focused row is selected again so one row always
         ' stays selected.
@@ -394,16 +393,16 @@ Public Class SelectDialog
 
         selectIndex = ListView1.SelectedItems(0).Index
         With ListView1.Items(selectIndex)
-            music = .SubItems(0).Text
+            descript = .SubItems(0).Text
             initTime = Integer.Parse(.SubItems(3).Text)
             extraTime = Integer.Parse(.SubItems(4).Text)
             maxTime = Integer.Parse(.SubItems(5).Text)
-            index = .Tag.ToString
+            musicCode = .Tag.ToString
         End With
 
-        isMusic = CBool(IIf(index = "-", False, True))
+        isMusic = musicCode <> "-"
 
-        TextBox1.Text = music
+        TextBox1.Text = descript
         NumericUpDown3.Value = initTime
         NumericUpDown4.Value = extraTime
         NumericUpDown5.Value = maxTime
@@ -474,7 +473,7 @@ Public Class SelectDialog
         e.DrawDefault = True
     End Sub
 
-    Private Sub listView1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
+    Private Sub ListView1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawListViewItemEventArgs) Handles ListView1.DrawItem
         ' A state of zero draws neither the background nor the icon.
         If (e.State = Nothing) Then '描画すべきでない状態の時
             Return
@@ -536,7 +535,7 @@ Public Class SelectDialog
     End Sub
 
     Private Sub DrawListViewItemIcon(ByVal e As System.Windows.Forms.DrawListViewItemEventArgs)
-        Dim img As Bitmap = CType(CreateMusicImage(CStr(e.Item.Tag)), Bitmap)
+        Dim img As Image = CreateMusicImage(CStr(e.Item.Tag))
         If img Is Nothing Then Return
 
         Dim index As Integer = 6 '処理対象
