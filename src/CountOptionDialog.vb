@@ -84,7 +84,7 @@ Public Class CountOptionDialog
     ''' A joystick button goes to whichever binding box has focus; with neither focused it is
     ''' ignored.
     ''' </summary>
-    Private Sub TextBox1_ButtonDown(ByVal sender As Object, ByVal e As ButtonEventArgs) Handles jsw.ButtonPushed
+    Private Sub TextBox_ButtonDown(ByVal sender As Object, ByVal e As ButtonEventArgs) Handles jsw.ButtonPushed
         Dim targetBox As TextBox = Nothing
 
         If Me.TextBox1.Focused Then

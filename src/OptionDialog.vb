@@ -145,7 +145,7 @@ Public Class OptionDialog
     ''' <summary>
     ''' A button press goes to whichever of the three boxes has focus and is ignored otherwise.
     ''' </summary>
-    Private Sub TextBox1_ButtonDown(ByVal sender As System.Object, ByVal e As JoystickUtils.ButtonEventArgs) Handles jsw.ButtonPushed
+    Private Sub TextBox_ButtonDown(ByVal sender As System.Object, ByVal e As JoystickUtils.ButtonEventArgs) Handles jsw.ButtonPushed
         Dim t As TextBox = Nothing
         If TextBox1.Focused Then
             t = TextBox1
