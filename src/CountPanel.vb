@@ -5,7 +5,6 @@ Public Class CountPanel
     ''' Clamp range for both Numerator and Denominator. A set value of 1200 is stored as 999, and -3
     ''' is stored as 0.
     ''' </summary>
-    Private Const MaxDiscriptWidth As Integer = 100
     Private Const MinCount As Integer = 0
     Private Const MaxCount As Integer = 999
     Private _StartKey As InputValue = InputValue.Unknown
@@ -202,14 +201,14 @@ Public Class CountPanel
         Dim dlg As New CountOptionDialog
         ' LabelClick is raised with the panel itself as sender, so this cast holds.
         Dim panel As CountPanel = CType(sender, CountPanel)
-        Dim inikey As InputValue = panel._StartKey
+        Dim inckey As InputValue = panel._StartKey
         Dim deckey As InputValue = panel._StopKey
 
         ' Key hooking is off while the dialog is open, so keys pressed in it do not step any
         ' timer. It is turned back on after the dialog is disposed, even when applying fails.
         FormControler.CanKeyHook = False
         Try
-            dlg.IncKey = inikey
+            dlg.IncKey = inckey
             dlg.DecKey = deckey
             dlg.CountData = panel.CountData
             dlg.TimerKeys = FormControler.GetTimerTable
@@ -220,13 +219,13 @@ Public Class CountPanel
                 panel.CountData = dlg.CountData
 
                 'インクリメントキーの設定処理
-                If Not inikey.Equals(nStartKey) Then
+                If Not inckey.Equals(nStartKey) Then
                     ' The label changes only when the registration moves to the new key.
-                    If FormControler.SwapHotKey(inikey, nStartKey) Then
+                    If FormControler.SwapHotKey(inckey, nStartKey) Then
                         panel.HotKeyText = (New HotKeyMap).GetModifiedString(nStartKey)
                     Else
-                        panel._StartKey = inikey
-                        panel.HotKeyText = (New HotKeyMap).GetModifiedString(inikey)
+                        panel._StartKey = inckey
+                        panel.HotKeyText = (New HotKeyMap).GetModifiedString(inckey)
                         MsgBox(String.Format("'{0}'は使用中です", nStartKey.GetModifiedKeyString))
                     End If
                 End If
@@ -286,7 +285,6 @@ Public Class CountPanel
 #End Region
 
 #Region "button"
-    Private Event ChangeFunctionType(ByVal value As TimerPanel.FunctionButtonType)
     ''■ 件数パネル内の各オブジェクトのクリック通知を変更する
     Public Event LabelClick(ByVal sender As Object, ByVal e As System.EventArgs)
     Private Sub Label_Clicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles NameLabel.Click
