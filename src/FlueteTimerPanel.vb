@@ -335,41 +335,41 @@ Public Class FlueteTimerPanel
     Private Sub TimerDataChanged()
         If _TimerData Is Nothing Then Return
 
-        Dim labels() As PictureBox = {PictureBox1, PictureBox2, PictureBox3, PictureBox4}
-        Dim us As Char() = _TimerData.Music.ToCharArray()
+        Dim icons() As PictureBox = {PictureBox1, PictureBox2, PictureBox3, PictureBox4}
+        Dim notes As Char() = _TimerData.Music.ToCharArray()
 
         ' Each character of Music sets the icon at the same position. "-" and unknown characters
         ' clear it.
-        For i As Integer = 0 To us.Length - 1
-            Select Case us(i)
+        For i As Integer = 0 To notes.Length - 1
+            Select Case notes(i)
                 Case "r"c
-                    labels(i).Image = My.Resources.r
+                    icons(i).Image = My.Resources.r
                 Case "b"c
-                    labels(i).Image = My.Resources.b
+                    icons(i).Image = My.Resources.b
                 Case "g"c
-                    labels(i).Image = My.Resources.g
+                    icons(i).Image = My.Resources.g
                 Case "p"c
-                    labels(i).Image = My.Resources.p
+                    icons(i).Image = My.Resources.p
                 Case "a"c
-                    labels(i).Image = My.Resources.a
+                    icons(i).Image = My.Resources.a
                 Case "y"c
-                    labels(i).Image = My.Resources.y
+                    icons(i).Image = My.Resources.y
                 Case "w"c
-                    labels(i).Image = My.Resources.w
+                    icons(i).Image = My.Resources.w
                 Case "c"c
-                    labels(i).Image = My.Resources.c
+                    icons(i).Image = My.Resources.c
                 Case "o"c
-                    labels(i).Image = My.Resources.o
+                    icons(i).Image = My.Resources.o
                 Case "-"c
-                    labels(i).Image = Nothing
+                    icons(i).Image = Nothing
                 Case Else
-                    labels(i).Image = Nothing
+                    icons(i).Image = Nothing
             End Select
         Next
 
         ' Icons past the end of Music are cleared, so a shorter melody leaves no stale icons.
-        For i As Integer = us.Length To labels.Length - 1
-            labels(i).Image = Nothing
+        For i As Integer = notes.Length To icons.Length - 1
+            icons(i).Image = Nothing
         Next
 
         HotKeyText = New HotKeyMap().GetModifiedString(_TimerData.StartKey)
@@ -384,7 +384,7 @@ Public Class FlueteTimerPanel
 
     '----- 表示スタイルの変更 -----
     Protected Overrides Sub OnViewChanged(ByVal value As TimerStyle)
-        Dim labels() As PictureBox = {PictureBox1, PictureBox2, PictureBox3, PictureBox4}
+        Dim icons() As PictureBox = {PictureBox1, PictureBox2, PictureBox3, PictureBox4}
 
         ' The Simple view hides the icons and hot key and shrinks the panel to one row 18 high.
         ' Advance restores the 48-high layout.
@@ -398,7 +398,7 @@ Public Class FlueteTimerPanel
 
             Me.Size = New Size(255, 18)
 
-            For Each ctrl In labels
+            For Each ctrl In icons
                 ctrl.Visible = False
             Next
             HotKeyLabel.Visible = False
@@ -412,7 +412,7 @@ Public Class FlueteTimerPanel
             TimerLable.Size = New Size(118, 11)
             Me.Size = New Size(255, 48)
 
-            For Each ctrl In labels
+            For Each ctrl In icons
                 ctrl.Visible = True
             Next
             HotKeyLabel.Visible = True
@@ -436,7 +436,7 @@ Public Class FlueteTimerPanel
     End Property
     '----- ビープ音 -----
     Private Sub PlayBeep()
-        Dim f As String = (_TimerData.AlertFileName)
+        Dim f As String = _TimerData.AlertFileName
         Dim IsUseFile As Boolean = _TimerData.UseAlertFile
 
         ' An empty or missing file falls back to Beep, as does a playback exception.
